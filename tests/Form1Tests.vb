@@ -1,6 +1,3 @@
-Imports System.Reflection
-Imports Xunit
-
 Public Class Form1Tests
 
     Private Shared Function Open() As Form1
@@ -77,18 +74,12 @@ Public Class Form1Tests
         Assert.Equal("255.0.0.0", mask)
     End Sub
 
-    ' Job 2
-    <Fact> Public Sub MaskBitsShowTheDottedMask()
-        Using f = Open()
-            f.NumericUpDown1.Value = 20
-            Assert.Equal("255.255.240.0", f.TextBox5.Text)
-        End Using
-    End Sub
-
+    ' Job 2, with the partial octet second, third and fourth
     <Theory>
     <InlineData(12, "255.240.0.0")>
+    <InlineData(20, "255.255.240.0")>
     <InlineData(30, "255.255.255.252")>
-    Public Sub MaskFillsTheOctetItsBitsEndIn(ByVal bits As Integer, ByVal mask As String)
+    Public Sub MaskBitsShowTheDottedMask(ByVal bits As Integer, ByVal mask As String)
         Using f = Open()
             f.NumericUpDown1.Value = bits
             Assert.Equal(mask, f.TextBox5.Text)
