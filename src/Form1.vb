@@ -236,6 +236,7 @@ Public Class Form1
 
         Dim frm As New Form2
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
 End Class
