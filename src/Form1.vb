@@ -170,7 +170,7 @@ Public Class Form1
 
         ' Empty text fails too, because TextLength must be above zero.
         If Not (Val(sender.text) >= 0 And Val(sender.text) <= 255 And sender.TextLength > 0) Then
-            MsgBox("错误的数据范围，请输入0－255的数字", 48)
+            MsgBox("错误的数据范围，请输入0－255的数字", MsgBoxStyle.Exclamation)
             sender.text = ""
         End If
     End Sub
@@ -214,7 +214,7 @@ Public Class Form1
         ' A first octet of 127 or 224 and above is refused. Clearing TextBox1 raises this handler
         ' again with empty text, so the check below skips ShowSubNet.
         If Val(Me.TextBox1.Text) >= 224 Or Val(Me.TextBox1.Text) = 127 Then
-            MsgBox("对不起，这些地址是被保留的，你无法使用", 48)
+            MsgBox("对不起，这些地址是被保留的，你无法使用", MsgBoxStyle.Exclamation)
             Me.TextBox1.Text = ""
         End If
         If sender.text <> "" Then
