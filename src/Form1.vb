@@ -55,7 +55,7 @@ Public Class Form1
         Dim i As Integer
         Dim Net As String = "网络：" & Me.TextBox1.Text & "." & Me.TextBox2.Text & "." & Me.TextBox3.Text & "." & Me.TextBox4.Text
         Dim Mask As String = Net & vbCrLf & "掩码：" & Me.TextBox5.Text & "/" & Trim(Str(ZwdNumber))
-        Dim Start, Enddd As String
+        Dim Start, Finish As String
         Select Case Int(ZwdNumber / 8)
             Case 1
                 ' Each subnet spans the partial octet block times the two free octets: /10 gives
@@ -63,8 +63,8 @@ Public Class Form1
                 Mask = Mask & vbCrLf & "划分：" & Trim(Str(SubNumber)) & "个子网,每个子网" & Trim(Str(Num * 256 * 256)) & "个地址" & vbCrLf
                 For i = 0 To SubNumber - 1
                     Start = Trim(Me.TextBox1.Text) & "." & Trim(Str(i * Num)) & ".0" & ".0"
-                    Enddd = Trim(Me.TextBox1.Text) & "." & Trim(Str((i + 1) * Num - 1)) & ".255" & ".255"
-                    Mask = Mask & vbCrLf & "(" & Trim(Str(i + 1)) & ")  " & Start & " - " & Enddd
+                    Finish = Trim(Me.TextBox1.Text) & "." & Trim(Str((i + 1) * Num - 1)) & ".255" & ".255"
+                    Mask = Mask & vbCrLf & "(" & Trim(Str(i + 1)) & ")  " & Start & " - " & Finish
                 Next i
             Case 2
                 ' With the second octet 0, the count is multiplied by 256 to cover every
@@ -74,17 +74,17 @@ Public Class Form1
                     Mask = Mask & vbCrLf & "划分：" & Trim(Str(SubNumber * 256)) & "个子网,每个子网" & Trim(Str(Num * 256)) & "个地址" & vbCrLf
                     For i = 0 To SubNumber - 1
                         Start = Trim(Me.TextBox1.Text) & "." & Trim(Me.TextBox2.Text) & "." & Trim(Str(i * Num)) & ".0"
-                        Enddd = Trim(Me.TextBox1.Text) & "." & Trim(Me.TextBox2.Text) & "." & Trim(Str((i + 1) * Num - 1)) & ".255"
-                        Mask = Mask & vbCrLf & "(" & Trim(Str(i + 1)) & ")  " & Start & " - " & Enddd
+                        Finish = Trim(Me.TextBox1.Text) & "." & Trim(Me.TextBox2.Text) & "." & Trim(Str((i + 1) * Num - 1)) & ".255"
+                        Mask = Mask & vbCrLf & "(" & Trim(Str(i + 1)) & ")  " & Start & " - " & Finish
                     Next i
-                    Dim bub As String = Trim(Me.TextBox1.Text) & ".X"
-                    Mask &= vbCrLf & vbCrLf & "想获得更多的地址" & vbCrLf & "请将以上各地址范围 " & bub & vbCrLf & "中的X替换为1-255相应的数值"
+                    Dim Pattern As String = Trim(Me.TextBox1.Text) & ".X"
+                    Mask &= vbCrLf & vbCrLf & "想获得更多的地址" & vbCrLf & "请将以上各地址范围 " & Pattern & vbCrLf & "中的X替换为1-255相应的数值"
                 Else
                     Mask = Mask & vbCrLf & "划分：" & Trim(Str(SubNumber)) & "个子网,每个子网" & Trim(Str(Num * 256)) & "个地址" & vbCrLf
                     For i = 0 To SubNumber - 1
                         Start = Trim(Me.TextBox1.Text) & "." & Trim(Me.TextBox2.Text) & "." & Trim(Str(i * Num)) & ".0"
-                        Enddd = Trim(Me.TextBox1.Text) & "." & Trim(Me.TextBox2.Text) & "." & Trim(Str((i + 1) * Num - 1)) & ".255"
-                        Mask = Mask & vbCrLf & "(" & Trim(Str(i + 1)) & ")  " & Start & " - " & Enddd
+                        Finish = Trim(Me.TextBox1.Text) & "." & Trim(Me.TextBox2.Text) & "." & Trim(Str((i + 1) * Num - 1)) & ".255"
+                        Mask = Mask & vbCrLf & "(" & Trim(Str(i + 1)) & ")  " & Start & " - " & Finish
                     Next i
                 End If
             Case 3
@@ -92,26 +92,26 @@ Public Class Form1
                     Mask = Mask & vbCrLf & "划分：" & Trim(Str(SubNumber * 256 * 256)) & "个子网,每个子网" & Trim(Str(Num)) & "个地址" & vbCrLf
                     For i = 0 To SubNumber - 1
                         Start = Trim(Me.TextBox1.Text) & "." & Trim(Me.TextBox2.Text) & "." & Trim(Me.TextBox3.Text) & "." & Trim(Str(i * Num))
-                        Enddd = Trim(Me.TextBox1.Text) & "." & Trim(Me.TextBox2.Text) & "." & Trim(Me.TextBox3.Text) & "." & Trim(Str((i + 1) * Num - 1))
-                        Mask = Mask & vbCrLf & "(" & Trim(Str(i + 1)) & ")  " & Start & " - " & Enddd
+                        Finish = Trim(Me.TextBox1.Text) & "." & Trim(Me.TextBox2.Text) & "." & Trim(Me.TextBox3.Text) & "." & Trim(Str((i + 1) * Num - 1))
+                        Mask = Mask & vbCrLf & "(" & Trim(Str(i + 1)) & ")  " & Start & " - " & Finish
                     Next i
-                    Dim bub As String = Trim(Me.TextBox1.Text) & ".X" & ".Y"
-                    Mask &= vbCrLf & vbCrLf & "想获得更多的地址" & vbCrLf & "请将以上各地址范围 " & bub & vbCrLf & "中的X,Y分别替换为1-255相应的数值"
+                    Dim Pattern As String = Trim(Me.TextBox1.Text) & ".X" & ".Y"
+                    Mask &= vbCrLf & vbCrLf & "想获得更多的地址" & vbCrLf & "请将以上各地址范围 " & Pattern & vbCrLf & "中的X,Y分别替换为1-255相应的数值"
                 ElseIf Val(Me.TextBox2.Text) <> 0 And Val(Me.TextBox3.Text) = 0 Then
                     Mask = Mask & vbCrLf & "划分：" & Trim(Str(SubNumber * 256)) & "个子网,每个子网" & Trim(Str(Num)) & "个地址" & vbCrLf
                     For i = 0 To SubNumber - 1
                         Start = Trim(Me.TextBox1.Text) & "." & Trim(Me.TextBox2.Text) & "." & Trim(Me.TextBox3.Text) & "." & Trim(Str(i * Num))
-                        Enddd = Trim(Me.TextBox1.Text) & "." & Trim(Me.TextBox2.Text) & "." & Trim(Me.TextBox3.Text) & "." & Trim(Str((i + 1) * Num - 1))
-                        Mask = Mask & vbCrLf & "(" & Trim(Str(i + 1)) & ")  " & Start & " - " & Enddd
+                        Finish = Trim(Me.TextBox1.Text) & "." & Trim(Me.TextBox2.Text) & "." & Trim(Me.TextBox3.Text) & "." & Trim(Str((i + 1) * Num - 1))
+                        Mask = Mask & vbCrLf & "(" & Trim(Str(i + 1)) & ")  " & Start & " - " & Finish
                     Next i
-                    Dim bub As String = Trim(Me.TextBox1.Text) & "." & Trim(Me.TextBox2.Text) & ".Y"
-                    Mask &= vbCrLf & vbCrLf & "想获得更多的地址" & vbCrLf & "请将以上各地址范围 " & bub & vbCrLf & "中的Y替换为1-255相应的数值"
+                    Dim Pattern As String = Trim(Me.TextBox1.Text) & "." & Trim(Me.TextBox2.Text) & ".Y"
+                    Mask &= vbCrLf & vbCrLf & "想获得更多的地址" & vbCrLf & "请将以上各地址范围 " & Pattern & vbCrLf & "中的Y替换为1-255相应的数值"
                 Else
                     Mask = Mask & vbCrLf & "划分：" & Trim(Str(SubNumber)) & "个子网,每个子网" & Trim(Str(Num)) & "个地址" & vbCrLf
                     For i = 0 To SubNumber - 1
                         Start = Trim(Me.TextBox1.Text) & "." & Trim(Me.TextBox2.Text) & "." & Trim(Me.TextBox3.Text) & "." & Trim(Str(i * Num))
-                        Enddd = Trim(Me.TextBox1.Text) & "." & Trim(Me.TextBox2.Text) & "." & Trim(Me.TextBox3.Text) & "." & Trim(Str((i + 1) * Num - 1))
-                        Mask = Mask & vbCrLf & "(" & Trim(Str(i + 1)) & ")  " & Start & " - " & Enddd
+                        Finish = Trim(Me.TextBox1.Text) & "." & Trim(Me.TextBox2.Text) & "." & Trim(Me.TextBox3.Text) & "." & Trim(Str((i + 1) * Num - 1))
+                        Mask = Mask & vbCrLf & "(" & Trim(Str(i + 1)) & ")  " & Start & " - " & Finish
                     Next i
                 End If
         End Select
