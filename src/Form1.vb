@@ -36,7 +36,7 @@ Public Class Form1
         ' example, /20 gives 255.255.240.0.
         Select Case Int(b / 8)
             Case 1
-                MyMask = "255." & My2to10(b Mod 8) & ".0." & "0"
+                MyMask = "255." & My2to10(b Mod 8) & ".0.0"
             Case 2
                 MyMask = "255.255." & My2to10(b Mod 8) & ".0"
             Case 3
@@ -62,8 +62,8 @@ Public Class Form1
                 ' 64 * 256 * 256 = 4194304 addresses.
                 Mask = Mask & vbCrLf & "划分：" & Trim(Str(SubNumber)) & "个子网,每个子网" & Trim(Str(Num * 256 * 256)) & "个地址" & vbCrLf
                 For i = 0 To SubNumber - 1
-                    Start = Trim(Me.TextBox1.Text) & "." & Trim(Str(i * Num)) & ".0" & ".0"
-                    Finish = Trim(Me.TextBox1.Text) & "." & Trim(Str((i + 1) * Num - 1)) & ".255" & ".255"
+                    Start = Trim(Me.TextBox1.Text) & "." & Trim(Str(i * Num)) & ".0.0"
+                    Finish = Trim(Me.TextBox1.Text) & "." & Trim(Str((i + 1) * Num - 1)) & ".255.255"
                     Mask = Mask & vbCrLf & "(" & Trim(Str(i + 1)) & ")  " & Start & " - " & Finish
                 Next i
             Case 2
@@ -95,7 +95,7 @@ Public Class Form1
                         Finish = Trim(Me.TextBox1.Text) & "." & Trim(Me.TextBox2.Text) & "." & Trim(Me.TextBox3.Text) & "." & Trim(Str((i + 1) * Num - 1))
                         Mask = Mask & vbCrLf & "(" & Trim(Str(i + 1)) & ")  " & Start & " - " & Finish
                     Next i
-                    Dim Pattern As String = Trim(Me.TextBox1.Text) & ".X" & ".Y"
+                    Dim Pattern As String = Trim(Me.TextBox1.Text) & ".X.Y"
                     Mask &= vbCrLf & vbCrLf & "想获得更多的地址" & vbCrLf & "请将以上各地址范围 " & Pattern & vbCrLf & "中的X,Y分别替换为1-255相应的数值"
                 ElseIf Val(Me.TextBox2.Text) <> 0 And Val(Me.TextBox3.Text) = 0 Then
                     Mask = Mask & vbCrLf & "划分：" & Trim(Str(SubNumber * 256)) & "个子网,每个子网" & Trim(Str(Num)) & "个地址" & vbCrLf
