@@ -52,7 +52,7 @@ Public Class Form1Tests
         Return shown
     End Function
 
-    ' Job 1
+    ' Start
     <Fact> Public Sub StartOpensTheMainWindow()
         Dim title As String = "", net As String = "", mask As String = "", bits As Decimal
         Using t As New Timer With {.Interval = 100}
@@ -74,7 +74,7 @@ Public Class Form1Tests
         Assert.Equal("255.0.0.0", mask)
     End Sub
 
-    ' Job 2, with the partial octet second, third and fourth
+    ' Mask, with the partial octet second, third and fourth
     <Theory>
     <InlineData(12, "255.240.0.0")>
     <InlineData(20, "255.255.240.0")>
@@ -86,7 +86,7 @@ Public Class Form1Tests
         End Using
     End Sub
 
-    ' Job 3
+    ' Subnets
     <Fact> Public Sub TypedAddressListsItsSubnets()
         Using f = Open()
             Type(f, "192.168.")
@@ -120,7 +120,7 @@ Public Class Form1Tests
         End Using
     End Sub
 
-    ' Job 4
+    ' Octet entry
     <Fact> Public Sub DotMovesToTheNextBoxAndUnlocksIt()
         Using f = Open()
             Assert.True(f.TextBox2.ReadOnly)
@@ -181,7 +181,7 @@ Public Class Form1Tests
         End Using
     End Sub
 
-    ' Job 5
+    ' Checks of the octets
     <Fact> Public Sub OutOfRangeOctetIsRefusedWhenLeft()
         Using f = Open()
             f.TextBox3.Focus()
@@ -214,7 +214,7 @@ Public Class Form1Tests
         End Using
     End Sub
 
-    ' Job 6
+    ' About
     <Fact> Public Sub AboutShowsForm2UntilOk()
         Using f = Open()
             Assert.Equal({"关于 子网计算器"}, Boxes(Sub() f.MenuItem1.PerformClick()))
